@@ -69,6 +69,9 @@ Public Class Form1
         treasures.Clear()
         discovered.Clear()
         panelGrid.Controls.Clear()
+        For Each btn As Button In gridButtons
+            btn.Dispose()
+        Next
         gridButtons.Clear()
         GenerateTreasures()
         CreateGrid()

@@ -167,9 +167,11 @@ Public Class GameTests
         game.Show()
         Dim before = Treasures()
         Cells(True).First().PerformClick()
+        Dim oldButtons = game.panelGrid.Controls.OfType(Of Button)().ToList()
 
         game.btnRestart.PerformClick()
 
+        Assert.All(oldButtons, Sub(b) Assert.True(b.IsDisposed))
         Assert.NotSame(before, Treasures())
         Assert.Equal(5, Treasures().Count)
         Assert.Equal(64, Cells().Count)
